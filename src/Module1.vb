@@ -28,17 +28,17 @@ Module Module1
 
     Public Function loadRealmList()
         Dim counter As Integer = 0
-        ' Lines split on CRLF only.
-        Dim wowConfigLines As String() = Split(readFromFile(RLPath), vbCrLf)
+        ' Lines split on LF; Trim drops a CR.
+        Dim wowConfigLines As String() = Split(readFromFile(RLPath), vbLf)
         Dim realms As String() = New String(wowConfigLines.Length) {}
         For Each line In wowConfigLines
             If line.ToLower.Contains("realmlist") Then
                 If Not line.Contains(";") Then
                     ' Only an uncommented line (no ";") sets the active realm; lines with ";" are
                     ' still collected below as known servers.
-                    currentRealm = line.ToLower.Replace("set", "").Replace("realmlist ", "").Trim
+                    currentRealm = line.ToLower.Replace("set ", "").Replace("realmlist ", "").Trim
                 End If
-                line = line.ToLower.Replace("set", "").Replace("realmlist", "").Replace(";", "").Trim
+                line = line.ToLower.Replace("set ", "").Replace("realmlist", "").Replace(";", "").Trim
                 ' Entries of two characters or fewer are skipped.
                 If line.Length > 2 Then
                     realms(counter) = line
