@@ -15,4 +15,20 @@ Public Class LauncherTests
         RLPath = Path.Combine(Path.GetTempPath(), "none.wtf")
         Assert.Empty(loadRealmList())
     End Sub
+
+    Private Function play(text As String) As String()
+        WOWPath = "/bin/true"
+        Dim form As New Form1
+        form.Show()
+        form.ComboBox1.Text = text
+        form.Button1.PerformClick()
+        Return File.ReadAllLines(RLPath)
+    End Function
+
+    <Fact>
+    Public Sub PlayWritesChosenRealmActive()
+        realmFile("set realmlist a.org" & vbCrLf & ";set realmlist b.org" & vbCrLf)
+        Assert.Equal({";set realmlist a.org", "set realmlist b.org"}, play("b.org"))
+        Assert.Equal({";set realmlist a.org", ";set realmlist b.org", "set realmlist new.org"}, play("new.org"))
+    End Sub
 End Class
