@@ -23,7 +23,7 @@ Module Module1
             End If
             Return fileContent
         End If
-        Return False
+        Return ""
     End Function
 
     Public Function loadRealmList()

@@ -14,6 +14,7 @@ Public Class LauncherTests
         Assert.Equal("sunset.org", currentRealm)
         RLPath = Path.Combine(Path.GetTempPath(), "none.wtf")
         Assert.Empty(loadRealmList())
+        Assert.Equal("", readFromFile(RLPath))
     End Sub
 
     Private Function play(text As String) As String()
